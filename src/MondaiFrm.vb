@@ -402,7 +402,7 @@ trade:
         HikuBtn.Enabled = True
         KakeruBtn.Enabled = True
         WaruBtn.Enabled = True
-        If KakkoSu > 0 Then TojiBtn.Enabled = True
+        TojiBtn.Enabled = KakkoSu > 0
     End Sub
 
     Private Sub TasuBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TasuBtn.Click
@@ -460,8 +460,8 @@ trade:
     ''' </summary>
     Private Sub TojiBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TojiBtn.Click
         '閉じカッコ入力後の処理
-        SuBtn_Click()
         KakkoSu = KakkoSu - 1
+        SuBtn_Click()
         ExpressionTxt.Text = ExpressionTxt.Text + "）"
     End Sub
 
