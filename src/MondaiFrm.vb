@@ -627,9 +627,6 @@ trade:
             End If
 
         Else
-            ' Disabled here. SakuseiMondai leaves it disabled until a full expression is typed,
-            ' and after the summary it stays disabled.
-            AnsBtn.Enabled = False
             If MonIdx < MondaiSu Then '次の問題へボタンを押した時
                 Call SakuseiMondai()
                 JyoutaiFlg = 0
@@ -658,6 +655,9 @@ trade:
                 ExpressionTxt.Text = MondaiSu.ToString + "問中" + seikai.ToString + "問正解"
                 AnserTxt.Text = Judge
             End If
+            ' Disabled here. SakuseiMondai leaves it disabled until a full expression is typed,
+            ' and after the summary it stays disabled.
+            AnsBtn.Enabled = False
         End If
 
     End Sub
