@@ -101,9 +101,8 @@ Public Class GameTests
                                Assert.Equal(states(i), game.ExpressionTxt.Text + "|" + Enabled(game))
                            Next
                            Key(game, "（" + d(0) + "＋" + d(1))
-                           Dim start = states(0)
                            game.AllClrBtn.PerformClick()
-                           Assert.Equal(start, game.ExpressionTxt.Text + "|" + Enabled(game))
+                           Assert.Equal(states(0), game.ExpressionTxt.Text + "|" + Enabled(game))
                            ' Nothing of the cleared expression is left: the question's digits key anew.
                            Key(game, typed)
                            Assert.True(game.AnsBtn.Enabled)
