@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Drives the forms as the program joins them: the menu's start button opens the game form as a
-''' dialog, and the steps of a test run on it while that dialog's message loop is idle.
+''' dialog, and the steps of a test run on it from a timer that the dialog's message loop runs.
 ''' </summary>
 Friend Module Drive
 
