@@ -93,7 +93,7 @@ Public Class MondaiFrm
 
         Dim rnd As New Random(Now.Second * 1000 + Now.Millisecond)
         Do
-            SuList1(0) = SuList1(1) = SuList1(2) = SuList1(3) = 0
+            SuList1(0) = 0 : SuList1(1) = 0 : SuList1(2) = 0 : SuList1(3) = 0
             For i = 0 To 3
                 j = rnd.Next(10)
                 ' Zero is rejected and i is stepped back so the same slot is drawn again.
