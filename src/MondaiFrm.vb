@@ -190,18 +190,18 @@ Public Class MondaiFrm
                 ' next check straight to the evaluation.
                 If Y = 4 Or Y = 5 Then
                     If Not (Z = 0 Or Z = 1) Then
-                        GoTo psudo
+                        GoTo evaluate
                     End If
                     MonPattern(tmpCnt) = 1
-                    GoTo trade
+                    GoTo nextPattern
                 End If
                 ' Y 6 or 7 joined to the first part by × or ÷ is also marked and skipped.
                 If (Y = 6 Or Y = 7) AndAlso (Z = 2 Or Z = 3) Then
                     MonPattern(tmpCnt) = 1
-                    GoTo trade
+                    GoTo nextPattern
                 End If
 
-psudo:
+evaluate:
                 Select Case X
                     Case 0
                         SuList(0) = SuList(0) + SuList(1)
@@ -287,7 +287,7 @@ psudo:
                         End If
                     Case 3
                         ' A zero divisor skips the shape rather than dividing.
-                        If SuList(3) = 0 Then GoTo trade
+                        If SuList(3) = 0 Then GoTo nextPattern
                         SuList(0) = SuList(0) / SuList(3)
                         If Y = 0 Or Y = 1 Then
                             tmpKotae = "（" + tmpKotae + "）÷" + tmpY
@@ -319,7 +319,7 @@ psudo:
                     Exit For
                 End If
             End If
-trade:
+nextPattern:
         Next
 
         '当てはまるパターンに該当する式は消せるようにする
