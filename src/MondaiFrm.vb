@@ -145,7 +145,7 @@ Public Class MondaiFrm
         Dim X, Y, Z As Integer
         ' Double so division keeps fractions: 9÷2 is 4.5 here, which an Integer slot would not
         ' hold.
-        Dim SuList As Double() = New Double(4) {}
+        Dim SuList(4) As Double
         Dim tmpKotae As String
         Dim tmpCnt As Integer
         Dim ret As Boolean
@@ -176,7 +176,7 @@ Public Class MondaiFrm
             ' combines Su3 and Su4 on their own. Z joins the two parts.
             X = tmpCnt \ 32
             Y = (tmpCnt Mod 32) \ 4
-            Z = tmpCnt Mod 4 Mod 4
+            Z = tmpCnt Mod 4
             tmpKotae = ""
             tmpY = ""
 
