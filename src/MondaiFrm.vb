@@ -329,55 +329,55 @@ nextPattern:
     Private Sub OneBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OneBtn.Click
         SuBtn_Click()
         SuList2(1, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "１" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "１"
     End Sub
 
     Private Sub TwoBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TwoBtn.Click
         SuBtn_Click()
         SuList2(2, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "２" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "２"
     End Sub
 
     Private Sub ThreeBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ThreeBtn.Click
         SuBtn_Click()
         SuList2(3, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "３" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "３"
     End Sub
 
     Private Sub FourBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FourBtn.Click
         SuBtn_Click()
         SuList2(4, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "４" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "４"
     End Sub
 
     Private Sub FiveBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FiveBtn.Click
         SuBtn_Click()
         SuList2(5, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "５" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "５"
     End Sub
 
     Private Sub SixBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SixBtn.Click
         SuBtn_Click()
         SuList2(6, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "６" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "６"
     End Sub
 
     Private Sub SevenBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SevenBtn.Click
         SuBtn_Click()
         SuList2(7, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "７" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "７"
     End Sub
 
     Private Sub EightBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EightBtn.Click
         SuBtn_Click()
         SuList2(8, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "８" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "８"
     End Sub
 
     Private Sub NineBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NineBtn.Click
         SuBtn_Click()
         SuList2(9, 1) = 1
-        ExpressionTxt.Text = ExpressionTxt.Text + "９" : Exit Sub
+        ExpressionTxt.Text = ExpressionTxt.Text + "９"
     End Sub
 
 
