@@ -471,11 +471,11 @@ nextPattern:
     ''' </summary>
     Private Sub OneClrBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OneClrBtn.Click
         '一字消去
-        Dim Szr As Integer
-        Szr = ExpressionTxt.Text.Length
+        Dim MojiSu As Integer
+        MojiSu = ExpressionTxt.Text.Length
         Dim c As Char
-        If Szr > 0 Then
-            c = ExpressionTxt.Text(Szr - 1)
+        If MojiSu > 0 Then
+            c = ExpressionTxt.Text(MojiSu - 1)
             Select Case c
                 Case "１"c, "２"c, "３"c, "４"c, "５"c, "６"c, "７"c, "８"c, "９"c 'ここに全角数字を入れる
                     SuList2(Integer.Parse(StrConv(c, VbStrConv.Narrow)), 1) = 0
@@ -491,7 +491,7 @@ nextPattern:
                     ' closing bracket.
                     SuBtn_Click()
             End Select
-            ExpressionTxt.Text = ExpressionTxt.Text.Substring(0, Szr - 1)
+            ExpressionTxt.Text = ExpressionTxt.Text.Substring(0, MojiSu - 1)
         End If
     End Sub
 
@@ -559,12 +559,12 @@ nextPattern:
     ''' </summary>
     Private Sub AnsBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AnsBtn.Click
         Dim KeisanKekka As Double = 0
-        Dim mystring As String
+        Dim KeisanSiki As String
         Dim i As Integer = 0
-        Dim Szr As Integer = ExpressionTxt.Text.Length
+        Dim MojiSu As Integer = ExpressionTxt.Text.Length
 
         Dim seikai As Integer = 0
-        mystring = ""
+        KeisanSiki = ""
         Dim Judge As String = ""
 
 
@@ -580,23 +580,23 @@ nextPattern:
 
             ' Converts the full-width input to the ASCII form that mcCalc.evaluate receives. For
             ' example, "（１＋４）×３－５" becomes "(1+4)*3-5".
-            For i = 0 To Szr - 1
+            For i = 0 To MojiSu - 1
                 '入力テキストを計算用文字列に変換するループ
                 If ExpressionTxt.Text(i) = "１"c OrElse ExpressionTxt.Text(i) = "２"c OrElse ExpressionTxt.Text(i) = "３"c OrElse ExpressionTxt.Text(i) = "４"c OrElse ExpressionTxt.Text(i) = "５"c _
                 OrElse ExpressionTxt.Text(i) = "６"c OrElse ExpressionTxt.Text(i) = "７"c OrElse ExpressionTxt.Text(i) = "８"c OrElse ExpressionTxt.Text(i) = "９"c Then 'ここに数字を入れる
-                    mystring = mystring + StrConv(ExpressionTxt.Text(i), VbStrConv.Narrow)
+                    KeisanSiki = KeisanSiki + StrConv(ExpressionTxt.Text(i), VbStrConv.Narrow)
                 ElseIf ExpressionTxt.Text(i) = "＋"c Then
-                    mystring = mystring + "+"
+                    KeisanSiki = KeisanSiki + "+"
                 ElseIf ExpressionTxt.Text(i) = "－"c Then
-                    mystring = mystring + "-"
+                    KeisanSiki = KeisanSiki + "-"
                 ElseIf ExpressionTxt.Text(i) = "×"c Then
-                    mystring = mystring + "*"
+                    KeisanSiki = KeisanSiki + "*"
                 ElseIf ExpressionTxt.Text(i) = "÷"c Then
-                    mystring = mystring + "/"
+                    KeisanSiki = KeisanSiki + "/"
                 ElseIf ExpressionTxt.Text(i) = "（"c Then
-                    mystring = mystring + "("
+                    KeisanSiki = KeisanSiki + "("
                 ElseIf ExpressionTxt.Text(i) = "）"c Then
-                    mystring = mystring + ")"
+                    KeisanSiki = KeisanSiki + ")"
                 End If
 
             Next
@@ -604,7 +604,7 @@ nextPattern:
             Dim objCalc As mcCalc
             Try
                 objCalc = New mcCalc
-                KeisanKekka = objCalc.evaluate(mystring)
+                KeisanKekka = objCalc.evaluate(KeisanSiki)
                 ' Uses the same tolerance around 10 as TenCheck.
                 If KeisanKekka = 10 Or KeisanKekka = 9.999999999999998 Or KeisanKekka = 10.000000000000002 Then
                     Call PlaySound(1)
