@@ -1,7 +1,7 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' One test for each job in ../shared/JOBS.md, then the rules that the jobs rest on.
+''' One test for each thing the program does, then the rules that these rest on.
 ''' </summary>
 Public Class GameTests
 
